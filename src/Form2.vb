@@ -48,8 +48,7 @@ Public Class Form2
             m_Running = True
 
             For Each element As HtmlElement In doc.Images
-                Dim img As mshtml.HTMLImg = element.DomElement
-                Dim sSrc As String = img.src
+                Dim sSrc As String = element.GetAttribute("src")
                 Dim pic As New PictureBox
                 pic.BorderStyle = BorderStyle.Fixed3D
                 pic.SizeMode = PictureBoxSizeMode.AutoSize
