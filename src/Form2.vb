@@ -136,8 +136,25 @@ Public Class Form2
         get_img_url.Show()
     End Sub
 
+    ''' <summary>
+    ''' Saves each downloaded picture into the folder in txtDirectory, named after the end of its
+    ''' address's path; a picture whose download failed has no Image and is skipped.
+    ''' </summary>
     Private Sub btnSaveImages_Click(sender As Object, e As EventArgs) Handles btnSaveImages.Click
+        Try
+            If Not Directory.Exists(txtDirectory.Text) Then
+                Throw New DirectoryNotFoundException("The folder """ & txtDirectory.Text & """ doesn't exist.")
+            End If
+            For Each pic As PictureBox In flpPictures.Controls
+                If pic.Image IsNot Nothing Then
+                    Dim sName As String = Path.GetFileName(New Uri(pic.Tag).LocalPath)
+                    pic.Image.Save(Path.Combine(txtDirectory.Text, sName))
+                End If
+            Next
 
+        Catch ex As Exception
+            MessageBox.Show("Error saving images to " & txtDirectory.Text & vbCrLf & ex.Message, "Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub txtDirectory_TextChanged(sender As Object, e As EventArgs) Handles txtDirectory.TextChanged

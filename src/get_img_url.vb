@@ -52,8 +52,8 @@ Public Class get_img_url
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        PictureBox1.ImageLocation = TextBox2.Text
-        ' Load runs synchronously, blocking the form during the download.
-        PictureBox1.Load()
+        ' Load runs synchronously, blocking the form during the download. Setting ImageLocation
+        ' first would start another, asynchronous load under Mono, which collides with this one.
+        PictureBox1.Load(TextBox2.Text)
     End Sub
 End Class
