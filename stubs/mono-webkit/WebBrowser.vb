@@ -91,13 +91,22 @@ Namespace Mono.WebKit
             Go(url)
         End Sub
 
+        ''' <summary>
+        ''' Mono's WebBrowser.Refresh drops its document and asks for it again through Reload.
+        ''' </summary>
+        Public Sub Reload() Implements INavigation.Reload
+            If Document IsNot Nothing Then Go(Document.Url)
+        End Sub
+
+        Public Sub Reload(option_ As ReloadOption) Implements INavigation.Reload
+            Reload()
+        End Sub
+
         Public Function Back() As Boolean Implements INavigation.Back : End Function
         Public Function Forward() As Boolean Implements INavigation.Forward : End Function
         Public Sub Go(index As Integer) Implements INavigation.Go : End Sub
         Public Sub Go(index As Integer, relative As Boolean) Implements INavigation.Go : End Sub
         Public Sub Home() Implements INavigation.Home : End Sub
-        Public Sub Reload() Implements INavigation.Reload : End Sub
-        Public Sub Reload(option_ As ReloadOption) Implements INavigation.Reload : End Sub
         Public Sub [Stop]() Implements INavigation.Stop : End Sub
         Public ReadOnly Property CanGoBack As Boolean Implements INavigation.CanGoBack
         Public ReadOnly Property CanGoForward As Boolean Implements INavigation.CanGoForward
