@@ -63,6 +63,6 @@ Module Helpers
     Sub LoadPage()
         Forms.Form1.Show()
         Forms.Form1.GhostTextBox1.Text = Address("index.html")
-        Raise(Forms.Form1.GhostButton1, "OnClick", EventArgs.Empty)
+        Assert.Null(MessageCaption(Sub() Raise(Forms.Form1.GhostButton1, "OnClick", EventArgs.Empty)))
     End Sub
 End Module

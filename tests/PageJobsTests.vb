@@ -49,7 +49,7 @@ Public Class PageJobsTests
         Assert.Equal("Save Error", MessageCaption(Sub() Forms.Form2.btnSaveImages.PerformClick()))
 
         Directory.CreateDirectory(folder)
-        Forms.Form2.btnSaveImages.PerformClick()
+        Assert.Null(MessageCaption(Sub() Forms.Form2.btnSaveImages.PerformClick()))
         Assert.Equal({"a.png", "b.gif"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Using a As Image = Image.FromFile(Path.Combine(folder, "a.png")), b As Image = Image.FromFile(Path.Combine(folder, "b.gif"))
             Assert.Equal({New Size(30, 20), New Size(10, 40)}, {a.Size, b.Size})
