@@ -23,13 +23,12 @@ Public Class Form2
     'click the list images button
     Private Sub btnListImages_Click_1(sender As Object, e As EventArgs) Handles btnListImages.Click
 
-        ' The caption decides the action: only "List Images" starts a run; any other caption just
-        ' clears m_Running.
-        If btnListImages.Text = "List Images" Then
+        ' The caption decides the action: only "List Images" starts a run, once Form1 has a page;
+        ' otherwise it just clears m_Running.
+        If btnListImages.Text = "List Images" AndAlso Form1.WebBrowser1.Document IsNot Nothing Then
 
             Cursor = Cursors.WaitCursor
             btnListImages.Text = "Stop"
-            btnListImages.Enabled = False
             btnSaveImages.Enabled = False
 
             ' Lets the new caption and wait cursor repaint before the downloads begin.
@@ -39,7 +38,10 @@ Public Class Form2
             ' Runs backwards because detaching a control removes it from the collection and shifts
             ' later indexes.
             For i = flpPictures.Controls.Count - 1 To 0 Step -1
-                flpPictures.Controls(i).Parent = Nothing
+                Dim old As PictureBox = flpPictures.Controls(i)
+                old.Parent = Nothing
+                If old.Image IsNot Nothing Then old.Image.Dispose()
+                old.Dispose()
             Next i
 
 
@@ -99,7 +101,7 @@ Public Class Form2
             img = Bitmap.FromStream(ms)
 
         Catch ex As Exception
-            Console.Write("Error downloading picture " & url & vbCrLf & ex.Message, "Download Error")
+            Console.Write("Error downloading picture " & url & vbCrLf & ex.Message)
             Return Nothing
         End Try
        
@@ -114,6 +116,8 @@ Public Class Form2
     Private Sub pic_Click(sender As Object, e As EventArgs)
         Dim pic As PictureBox = sender
         pic.Parent = Nothing
+        If pic.Image IsNot Nothing Then pic.Image.Dispose()
+        pic.Dispose()
 
     End Sub
 

@@ -30,6 +30,11 @@ Public Class PageJobsTests
 
     <Fact>
     Public Sub ListImagesShowsOnePicturePerImgAndAClickRemovesIt()
+        Forms.Form1 = Nothing ' a new main window, with no page loaded yet
+        Raise(Forms.Form1.Label2, "OnClick", EventArgs.Empty)
+        Forms.Form2.btnListImages.PerformClick()
+        Assert.Equal("List Images", Forms.Form2.btnListImages.Text)
+
         Dim pictures = ListImages().Cast(Of PictureBox)().ToList()
         Dim expected As String() = {Address("a.png"), Address("b.gif?format=300w"), Address("missing.png")}
         Assert.Equal(expected, pictures.Select(Function(p) CStr(p.Tag)))
