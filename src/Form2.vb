@@ -122,7 +122,7 @@ Public Class Form2
     End Sub
 
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         m_Running = False
 
     End Sub
