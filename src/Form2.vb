@@ -21,7 +21,7 @@ Public Class Form2
     Private m_Running As Boolean = False
 
     'click the list images button
-    Private Sub btnListImages_Click_1(sender As Object, e As EventArgs) Handles btnListImages.Click
+    Private Sub btnListImages_Click(sender As Object, e As EventArgs) Handles btnListImages.Click
 
         ' The caption decides the action: only "List Images" starts a run, once Form1 has a page;
         ' otherwise it just clears m_Running.
