@@ -1,7 +1,7 @@
 ' A plain stand-in for the WebKit engine that Mono's WebBrowser control loads when
 ' MONO_BROWSER_ENGINE=webkit. It draws nothing; it downloads the page it is sent to (http, https or
 ' file), parses it with HtmlAgilityPack and hands Mono the document, its elements and their
-' attributes. Members that no job of the program reaches do nothing.
+' attributes. Members that the program never reaches do nothing.
 Imports System.Net
 Imports System.Reflection
 Imports System.Runtime.Remoting

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports virus_image_download
 
-Public Class PageJobsTests
+Public Class PageTests
     <Fact>
     Public Sub GoLoadsTheTypedAddressOrReportsItCannot()
         LoadPage()
